@@ -385,7 +385,7 @@ Public Class FrmExportar
         sSerieENF = BDEncrypt.Ler("Diversos", "SerieENF")
         iAnoENF = TransformaEmInteiro(BDEncrypt.Ler("Diversos", "AnoENF"))
         sPastaXML = BDEncrypt.Ler("Diversos", "PastaXML")
-        sPara = BDEncrypt.Ler("Diversos", "PastaXML")
+        sPara = BDEncrypt.Ler("EMAIL_Fornecedor", "Para")
 
 
         BDEncrypt = Nothing
