@@ -26,6 +26,7 @@ Friend Module Apoio
     ''' folder, the SMTP sink), then FrmExportar as its Load leaves it after Licenciamento.
     ''' </summary>
     Public Function Preparar(Optional ByVal sPara As String = "") As FrmExportar
+        SoNumHomeTemporario()
         Directory.CreateDirectory(Lorveno)
         Directory.CreateDirectory(PastaXML)
         File.Delete(Isi)
@@ -52,6 +53,11 @@ Friend Module Apoio
         frm.Limpar()
         Return frm
     End Function
+
+    ' The tests replace the settings under HOME: .ci/test points it at a temporary folder.
+    Public Sub SoNumHomeTemporario()
+        Assert.StartsWith(Path.GetTempPath, Lorveno)
+    End Sub
 
     ' FrmExportar_Load names the settings file before it calls LigaBD.
     Public Function NovoExportar() As FrmExportar

@@ -13,6 +13,7 @@ Public Class ExportarTestes
 
     <Fact>
     Sub LigaBD_JuntaAsDefinicoesASessao()
+        SoNumHomeTemporario()
         If Directory.Exists(Lorveno) Then Directory.Delete(Lorveno, True)
         Dim frm = NovoExportar()
 
