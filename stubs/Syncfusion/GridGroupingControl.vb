@@ -61,16 +61,14 @@ Namespace Syncfusion.Windows.Forms.Grid.Grouping
 
         Public Sub New()
             Table = New GridTable(Me)
-            TableOptions = New GridTableOptions(Me)
             TableDescriptor = New GridTableDescriptor(Me)
-            TableModel = New GridModel(Me)
         End Sub
 
         Public ReadOnly Property Table As GridTable
-        Public ReadOnly Property TableOptions As GridTableOptions
+        Public ReadOnly Property TableOptions As New GridTableOptions
         Public ReadOnly Property TableDescriptor As GridTableDescriptor
         Public ReadOnly Property TopLevelGroupOptions As New GridGroupOptions
-        Public ReadOnly Property TableModel As GridModel
+        Public ReadOnly Property TableModel As New GridModel
         Public Property GridVisualStyles As GridVisualStyles
         Public Property EnableAutoSize As Boolean
         Public Property AllowedOptimizations As Syncfusion.Grouping.EngineOptimizations
@@ -108,32 +106,13 @@ Namespace Syncfusion.Windows.Forms.Grid.Grouping
     End Class
 
     Public Class GridTable
-        Private ReadOnly Grelha As GridGroupingControl
-
         Friend Sub New(ByVal Grelha As GridGroupingControl)
-            Me.Grelha = Grelha
             Records = New GridRecords(Grelha)
         End Sub
 
         Public ReadOnly Property Records As GridRecords
-
         Public Property DefaultRecordRowHeight As Integer
-            Get
-                Return Grelha.RowTemplate.Height
-            End Get
-            Set(value As Integer)
-                Grelha.RowTemplate.Height = value
-            End Set
-        End Property
-
         Public Property DefaultColumnHeaderRowHeight As Integer
-            Get
-                Return Grelha.ColumnHeadersHeight
-            End Get
-            Set(value As Integer)
-                Grelha.ColumnHeadersHeight = value
-            End Set
-        End Property
     End Class
 
     Public Class GridRecords
@@ -156,47 +135,12 @@ Namespace Syncfusion.Windows.Forms.Grid.Grouping
         End Property
     End Class
 
+    ''' <summary>AllowSortColumns applies to the columns that DataSource creates.</summary>
     Public Class GridTableOptions
-        Private ReadOnly Grelha As GridGroupingControl
-        Private bOrdenar As Boolean = True
-        Private iSeleccao As GridSelectionFlags
-
-        Friend Sub New(ByVal Grelha As GridGroupingControl)
-            Me.Grelha = Grelha
-        End Sub
-
-        Public Property ListBoxSelectionColorOptions As GridListBoxSelectionColorOptions
-
-        Public Property AllowSortColumns As Boolean
-            Get
-                Return bOrdenar
-            End Get
-            Set(value As Boolean)
-                bOrdenar = value
-                For Each Coluna As DataGridViewColumn In Grelha.Columns
-                    Coluna.SortMode = If(value, DataGridViewColumnSortMode.Automatic, DataGridViewColumnSortMode.NotSortable)
-                Next
-            End Set
-        End Property
-
+        Public Property AllowSortColumns As Boolean = True
         Public Property ListBoxSelectionMode As SelectionMode
-            Get
-                Return If(Grelha.MultiSelect, SelectionMode.MultiExtended, SelectionMode.One)
-            End Get
-            Set(value As SelectionMode)
-                Grelha.MultiSelect = (value = SelectionMode.MultiSimple OrElse value = SelectionMode.MultiExtended)
-            End Set
-        End Property
-
+        Public Property ListBoxSelectionColorOptions As GridListBoxSelectionColorOptions
         Public Property AllowSelection As GridSelectionFlags
-            Get
-                Return iSeleccao
-            End Get
-            Set(value As GridSelectionFlags)
-                iSeleccao = value
-                If value.HasFlag(GridSelectionFlags.Row) Then Grelha.SelectionMode = DataGridViewSelectionMode.FullRowSelect
-            End Set
-        End Property
     End Class
 
     Public Class GridTableDescriptor
@@ -353,27 +297,10 @@ Namespace Syncfusion.Windows.Forms.Grid.Grouping
     End Class
 
     Public Class GridModel
-        Friend Sub New(ByVal Grelha As GridGroupingControl)
-            Options = New GridModelOptions(Grelha)
-        End Sub
-
-        Public ReadOnly Property Options As GridModelOptions
+        Public ReadOnly Property Options As New GridModelOptions
     End Class
 
     Public Class GridModelOptions
-        Private ReadOnly Grelha As GridGroupingControl
-
-        Friend Sub New(ByVal Grelha As GridGroupingControl)
-            Me.Grelha = Grelha
-        End Sub
-
         Public Property AlphaBlendSelectionColor As Color
-            Get
-                Return Grelha.DefaultCellStyle.SelectionBackColor
-            End Get
-            Set(value As Color)
-                Grelha.DefaultCellStyle.SelectionBackColor = value
-            End Set
-        End Property
     End Class
 End Namespace
