@@ -682,10 +682,10 @@ Public Class FrmExportar
                 '-----------------------------Valor do Pedido------------------------------
                 .WriteStartElement("importe")
                 Dim sTotalDoc As String
-                sTotalDoc = Tb_ValorLiq.Text
-                ' Tb_ValorLiq holds the "n2" text from Bt_Carga_Click. Only the comma is replaced,
-                ' so a group separator that "n2" adds for values of 1000 or more stays in the
-                ' element text.
+                sTotalDoc = Replace(Tb_ValorLiq.Text, Globalization.NumberFormatInfo.CurrentInfo.NumberGroupSeparator, "")
+                ' Tb_ValorLiq holds the "n2" text from Bt_Carga_Click. The group separator that "n2"
+                ' adds for values of 1000 or more is dropped and the comma becomes a dot, so the
+                ' element holds a plain decimal.
                 sTotalDoc = Replace(sTotalDoc, ",", ".")
 
                 .WriteString(sTotalDoc)

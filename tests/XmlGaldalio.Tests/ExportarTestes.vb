@@ -42,7 +42,7 @@ Public Class ExportarTestes
         Assert.Equal({"ART001", "ART002", "ART003"}, Enumerable.Range(0, Registos.Count).Select(Function(i) CStr(Registos(i).GetValue("Artigo"))))
         Assert.Equal({"Artigo", "Cód.Barras", "Designação Artigo", "Quant.", "Pr.Unit.", "Valor Líq."},
                      frm.Grid.Columns.Cast(Of DataGridViewColumn).Where(Function(c) c.Visible).Select(Function(c) c.HeaderText))
-        Assert.Equal("99,50", frm.Tb_ValorLiq.Text)
+        Assert.Equal("1" & Globalization.NumberFormatInfo.CurrentInfo.NumberGroupSeparator & "250,00", frm.Tb_ValorLiq.Text)
         Assert.Equal("30/11/2026", frm.Tb_Data.Text)
         Assert.True(frm.BtConf.Enabled)
         Assert.False(frm.Bt_Param.Enabled)
@@ -88,7 +88,7 @@ Public Class ExportarTestes
         Assert.Equal("Entregar de manhã", Cab.Element("comentario_pedido").Value)
         Assert.Equal("Empresa Teste, Lda", Cab.Element("comprador").Element("nombre").Value)
         Assert.Equal("8400000000001", Cab.Element("proveedor").Element("gln").Value)
-        Assert.Equal("99.50", Cab.Element("importe").Value)
+        Assert.Equal("1250.00", Cab.Element("importe").Value)
 
         Dim Linhas = Pedido.Element("lineas").Elements("linea").ToList
         Dim Valor = Function(l As Integer, Grupo As String, Campo As String) Linhas(l).Element(Grupo).Element(Campo).Value

@@ -1,5 +1,5 @@
 -- The tests' data: a company, a supplier with e-mail and one without, document ENF 2026 A 1 of
--- three lines (the first with a discount) and document ENF 2026 A 2 of the supplier without e-mail.
+-- three lines (the first with a discount, a total of 1250.00) and document ENF 2026 A 2 of the supplier without e-mail.
 INSERT INTO Empresa VALUES ('Empresa Teste, Lda', 'Rua do Comprador 1', '4000-001', 'Porto', 'PT', '500000001', '5600000000001', 'encomendas@empresa.pt');
 
 INSERT INTO Fornecedor VALUES
@@ -7,7 +7,7 @@ INSERT INTO Fornecedor VALUES
     (2, 'Fornecedor Dois', 'Rua Dois 2', '1000-002', 'Lisboa', 'PT', '500000002', '5600000000002', '');
 
 INSERT INTO Documento_Cab VALUES
-    ('ENF', 2026, 'A', 1, '2026-11-30', 1, 'Entregar de manhã', 90.00, 9.50, 0, 0),
+    ('ENF', 2026, 'A', 1, '2026-11-30', 1, 'Entregar de manhã', 1240.50, 9.50, 0, 0),
     ('ENF', 2026, 'A', 2, '2026-12-01', 2, '', 10.00, 0, 0, 0);
 
 INSERT INTO Documento_Lin VALUES
