@@ -502,9 +502,10 @@ Public Class FrmExportar
                 '--------------------comentario_pedido--------------------------------
                 .WriteStartElement("comentario_pedido")
                 Dim scoment As String
-                ' Assigning a DBNull column to a String throws InvalidCastException. Observ and
-                ' the company and supplier fields below therefore need values in the database.
-                scoment = myDtCab.Rows(0)("Observ")
+                ' A header without observations (NULL) writes an empty element. Assigning a DBNull
+                ' column to a String throws InvalidCastException, so the company and supplier
+                ' fields below need values in the database.
+                scoment = TransformaEmString(myDtCab.Rows(0)("Observ"))
                 .WriteString(scoment)
                 .WriteEndElement()
                 '--------------------------------------------------------------
@@ -770,12 +771,10 @@ Public Class FrmExportar
                     .WriteEndElement()
 
                     .WriteStartElement("neto_unitario")
-                    Dim dPrNetoUnit As Decimal
+                    Dim dPrNetoUnit As Decimal = 0
                     ' neto_unitario is the line net value divided by its quantity, e.g. 90.00 / 4
-                    ' = 22.50. A line with a Qtd of zero makes this Decimal division throw
-                    ' DivideByZeroException. The export then stops partway and the file on disk is
-                    ' incomplete.
-                    dPrNetoUnit = TransformaEmDecimal(myLinha.GetValue("ValorLiq")) / TransformaEmDecimal(myLinha.GetValue("Qtd"))
+                    ' = 22.50. A line with a Qtd of zero has nothing to divide by and writes 0.
+                    If dQtd <> 0 Then dPrNetoUnit = TransformaEmDecimal(myLinha.GetValue("ValorLiq")) / TransformaEmDecimal(myLinha.GetValue("Qtd"))
                     atrib = Math.Round(dPrNetoUnit, 2)
                     atrib = Replace(atrib, ",", ".")
                     .WriteString(atrib)

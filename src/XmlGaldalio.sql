@@ -32,7 +32,7 @@ CREATE TABLE Documento_Cab (
     Numero BIGINT NOT NULL,
     Data DATE NOT NULL,
     Terceiro INT NOT NULL REFERENCES Fornecedor (Terceiro),
-    Observ VARCHAR(255) NOT NULL DEFAULT '',
+    Observ VARCHAR(255),
     Base1Ori DECIMAL(15,2) NOT NULL DEFAULT 0,
     Base2Ori DECIMAL(15,2) NOT NULL DEFAULT 0,
     Base3Ori DECIMAL(15,2) NOT NULL DEFAULT 0,

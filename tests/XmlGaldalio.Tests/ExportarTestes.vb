@@ -106,5 +106,12 @@ Public Class ExportarTestes
         ' The export clears the form.
         Assert.Equal("", frm.Tb_NoDoc.Text)
         Assert.False(frm.BtConf.Enabled)
+
+        ' A header without observations and a line of quantity zero.
+        Carregar(frm, "2")
+        Clicar(frm, "BtConf_Click", Nao)
+        Pedido = XDocument.Load(PastaXML & "GALDALIO_ENF_2026_A_2.xml").Root
+        Assert.Equal("", Pedido.Element("cabecera").Element("comentario_pedido").Value)
+        Assert.Equal({"10", "0"}, Pedido.Element("lineas").Elements("linea").Select(Function(l) l.Element("precios").Element("neto_unitario").Value))
     End Sub
 End Class
