@@ -135,6 +135,12 @@ Public Class FrmExportar
 
     End Sub
 
+    ' Editing the type, year, series or number after Carregar disables Confirmar until the document
+    ' is loaded again, so the file name and n_pedido always name the lines in the grid.
+    Private Sub Tb_Chave_TextChanged(sender As Object, e As EventArgs) Handles Tb_TpDoc.TextChanged, Tb_Ano.TextChanged, Tb_Serie.TextChanged, Tb_NoDoc.TextChanged
+        BtConf.Enabled = False
+    End Sub
+
 
     ''' <summary>
     ''' KeyPreview lets the form see keys first. Plain Enter moves to the next control and Escape to
