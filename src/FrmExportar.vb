@@ -399,8 +399,7 @@ Public Class FrmExportar
 
     Public Sub LerEmpresa()
 
-        ' An empty company table only shows a message, but the XML export reads
-        ' myDtEmpresa.Rows(0) without checking the row count.
+        ' An empty company table shows a message here, and again when Confirmar is clicked.
         myDtEmpresa = oDados.LerEmpresa()
         If myDtEmpresa.Rows.Count > 0 Then
 
@@ -426,6 +425,12 @@ Public Class FrmExportar
     End Sub
 
     Private Sub BtConf_Click(sender As Object, e As EventArgs) Handles BtConf.Click
+        ' The buyer and the recipient come from the company row; without it nothing is written.
+        If myDtEmpresa.Rows.Count = 0 Then
+            MsgBox("Empresa não existente!", MsgBoxStyle.Information, "XML Jácome")
+            Exit Sub
+        End If
+
         ' Default XmlWriterSettings write UTF-8 with an XML declaration. Child elements are
         ' indented one tab per level.
         Dim Settings = New System.Xml.XmlWriterSettings
