@@ -1053,7 +1053,7 @@ Public Class FrmExportar
 
         Catch E As Exception
             ' Let the user know what went wrong.
-            Console.WriteLine(E.Message)
+            MsgBox(E.Message, MsgBoxStyle.Information, "XML Jácome")
         End Try
 
         Return body.ToString
