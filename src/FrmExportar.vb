@@ -380,6 +380,7 @@ Public Class FrmExportar
             Limpar()
         End If
 
+        oParam.Dispose()
         oParam = Nothing
     End Sub
 
@@ -420,6 +421,8 @@ Public Class FrmExportar
     Private Sub Bt_EMail_Click(sender As Object, e As EventArgs) Handles Bt_EMail.Click
         Dim oConfig As New FrmConfigMail
         oConfig.ShowDialog()
+        ' A form shown with ShowDialog is only hidden when it closes.
+        oConfig.Dispose()
 
         oConfig = Nothing
     End Sub

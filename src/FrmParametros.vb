@@ -81,6 +81,8 @@ Public Class FrmParametros
         Dim frmEmail As New FrmConfigMail
 
         frmEmail.ShowDialog()
+        ' A form shown with ShowDialog is only hidden when it closes.
+        frmEmail.Dispose()
 
         frmEmail = Nothing
     End Sub
