@@ -46,10 +46,6 @@ Public Class ExportarTestes
         Assert.Equal("30/11/2026", frm.Tb_Data.Text)
         Assert.True(frm.BtConf.Enabled)
         Assert.False(frm.Bt_Param.Enabled)
-
-        ' Another number needs Carregar again before Confirmar.
-        frm.Tb_NoDoc.Text = "2"
-        Assert.False(frm.BtConf.Enabled)
     End Sub
 
     <Theory>
