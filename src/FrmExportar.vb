@@ -196,11 +196,11 @@ Public Class FrmExportar
         Dim BDEncrypt As New Geral.ini
         BDEncrypt.FicheiroIni = cFicheiroIsi
 
-        If Not System.IO.File.Exists(mySession.FicheiroIni.ToString) Then
+        If Not System.IO.File.Exists(mySession.FicheiroIni) Then
 
             Dim oBase As New Geral.Base
 
-            If Not oBase.Ligacaodados_Criar(mySession.FicheiroIni.ToString) Then
+            If Not oBase.Ligacaodados_Criar(mySession.FicheiroIni) Then
                 oBase = Nothing
                 End
             End If
@@ -213,7 +213,7 @@ Public Class FrmExportar
                 If BDEncrypt.Ler("SQL", "Servidor") = "" Or BDEncrypt.Ler("Sql", "Username") = "" Or BDEncrypt.Ler("Sql", "Password") = "" Or BDEncrypt.Ler("Sql", "Empresa") = "" Then
                     Dim oBase As New Geral.Base
 
-                    If Not oBase.Ligacaodados_Criar(mySession.FicheiroIni.ToString) Then
+                    If Not oBase.Ligacaodados_Criar(mySession.FicheiroIni) Then
                         oBase = Nothing
                         End
                     End If
@@ -221,7 +221,7 @@ Public Class FrmExportar
             Else
                 Dim oBase As New Geral.Base
 
-                If Not oBase.Ligacaodados_Criar(mySession.FicheiroIni.ToString) Then
+                If Not oBase.Ligacaodados_Criar(mySession.FicheiroIni) Then
                     oBase = Nothing
                     End
                 End If
@@ -232,13 +232,13 @@ Public Class FrmExportar
 
         ' The session fields are set only when LigacaoBaseDados returns True. Otherwise mySession
         ' keeps just the FicheiroIni set above.
-        If ocBase.LigacaoBaseDados(sConnString, sBDServidor, sBDUser, sBDPassword, sBDNome, mySession.FicheiroIni.ToString) Then
+        If ocBase.LigacaoBaseDados(sConnString, sBDServidor, sBDUser, sBDPassword, sBDNome, mySession.FicheiroIni) Then
 
             With mySession
                 .ConnectionString = sConnString
-                .Servidor = sBDServidor.ToString
-                .SqlUser = sBDUser.ToString
-                .SqlPassword = sBDPassword.ToString
+                .Servidor = sBDServidor
+                .SqlUser = sBDUser
+                .SqlPassword = sBDPassword
                 .NomeBaseDados = sBDNome
                 .FicheiroIni = cFicheiroIsi
             End With
