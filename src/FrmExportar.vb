@@ -101,14 +101,14 @@ Public Class FrmExportar
                 Grid.Visible = True
 
                 'Valor Liquido
-                Dim iValorLiq As Decimal
+                Dim dValorLiq As Decimal
 
                 ' The net value is the sum of the four tax bases in the header, rounded half to
                 ' even to 2 places, e.g. 100.125 gives 100.12.
-                iValorLiq = myDtCab.Rows(0)("Base1Ori") + myDtCab.Rows(0)("Base2Ori") + myDtCab.Rows(0)("Base3Ori") + myDtCab.Rows(0)("Base4Ori")
+                dValorLiq = myDtCab.Rows(0)("Base1Ori") + myDtCab.Rows(0)("Base2Ori") + myDtCab.Rows(0)("Base3Ori") + myDtCab.Rows(0)("Base4Ori")
 
-                iValorLiq = Math.Round(iValorLiq, 2)
-                Tb_ValorLiq.Text = iValorLiq.ToString("n2")
+                dValorLiq = Math.Round(dValorLiq, 2)
+                Tb_ValorLiq.Text = dValorLiq.ToString("n2")
 
                 Tb_Data.Text = myDtCab.Rows(0)("Data")
 
