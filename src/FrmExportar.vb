@@ -1018,10 +1018,10 @@ Public Class FrmExportar
     Public Function LerModeloHTML(ByVal sFicheiro As String, ByVal sGrelhaHTML As String, ByVal sPercursoCss As String) As String
         Dim body As New StringBuilder
         Dim Css As String
-        Dim Dom As String
+        Dim Assinatura As String
 
         Css = sPercursoCss & "minimal-table.css"
-        Dom = sPercursoCss & "Assinatura.png"
+        Assinatura = sPercursoCss & "Assinatura.png"
 
         Try
             Dim objReader As New System.IO.StreamReader(sFicheiro, System.Text.Encoding.Default)
@@ -1040,7 +1040,7 @@ Public Class FrmExportar
                         body.Append(Replace(sLine, "@css@", Css))
                     Else
                         If sLine.Contains("@Assinatura.png@") Then
-                            body.Append(Replace(sLine, "@Assinatura.png@", Dom))
+                            body.Append(Replace(sLine, "@Assinatura.png@", Assinatura))
                         Else
                             If sLine.Contains("<BODY>") = True Then
                                 Continue Do
