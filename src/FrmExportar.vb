@@ -594,9 +594,9 @@ Public Class FrmExportar
                 .WriteEndElement()
 
                 .WriteStartElement("direccion")
-                Dim sMorEmp1 As String
-                sMorEmp1 = myDtEmpresa.Rows(0)("Morada")
-                .WriteString(sMorEmp1)
+                Dim sMorDest As String
+                sMorDest = myDtEmpresa.Rows(0)("Morada")
+                .WriteString(sMorDest)
                 .WriteEndElement()
 
                 .WriteStartElement("cp")
