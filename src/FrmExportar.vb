@@ -456,7 +456,7 @@ Public Class FrmExportar
                 '  Begin the document
                 .WriteStartDocument()
 
-                'RaiseElement
+                'Root element
                 .WriteStartElement("pedido")
 
                 'Cabeçalho
